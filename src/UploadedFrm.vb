@@ -1,0 +1,3 @@
+Public Class UploadedFrm
+
+End Class

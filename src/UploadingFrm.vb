@@ -1,0 +1,3 @@
+Public Class UploadingFrm
+
+End Class
