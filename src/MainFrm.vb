@@ -50,6 +50,7 @@ Public Class MainFrm
             End Try
         End If
         HasAppInit = True
+        UpdateChecker.RunWorkerAsync()
     End Sub
 
     Function InOperationCheck(Optional Silent As Boolean = False)
@@ -220,6 +221,10 @@ Public Class MainFrm
         Catch
             e.Result = "Error"
         End Try
+    End Sub
+
+    Private Sub UpdateChecker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateChecker.RunWorkerCompleted
+        If e.Result = "Update" Then UpdateNotificationFrm.Show()
     End Sub
 
     Private Sub Button2_Click_1(sender As Object, e As System.EventArgs) Handles Button2.Click
