@@ -56,6 +56,9 @@ Public Class UpdateFrm
             'Just closes the app for now
             MainFrm.ClosingApp = True
             Application.Exit()
+            ' Under Mono, Exit from this modal dialog ends only the dialog's message loop, so the
+            ' program is ended here.
+            End
 
         Catch ex As Exception
             MsgBox("Failed to download update! Try again or obtain the update manually from update-server.example!" & vbNewLine & "Exception msg: " & ex.Message, MsgBoxStyle.Exclamation)
