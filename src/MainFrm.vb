@@ -127,7 +127,8 @@ Public Class MainFrm
     End Sub
 
     Private Sub ImageUploader_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles ImageUploader.DoWork
-        InOperationCheck()
+        ' The check opens its dialogs on the UI thread, where MainFrm and its forms live.
+        Invoke(Sub() InOperationCheck())
         Try
             Dim wClient2 As New Net.WebClient
             Dim VersionCheckString As String = wClient2.DownloadString("http://snapupload.example/api.php?action=versioncheck")

@@ -8,5 +8,8 @@ Public Class OutOfOrderFrm
         ' Set before Exit so handlers that run while the application exits already see it.
         MainFrm.ClosingApp = True
         Application.Exit()
+        ' Under Mono, Exit from this modal dialog ends only the dialog's message loop, so the
+        ' program is ended here.
+        End
     End Sub
 End Class
