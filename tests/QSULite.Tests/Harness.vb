@@ -113,10 +113,7 @@ Friend Class StubServer
     Sub New(Optional version As String = "2.0", Optional down As Boolean = False)
         Directory.CreateDirectory(Path.Combine(Folder, "builds", "updates"))
         File.WriteAllText(Path.Combine(Folder, "changelog.txt"), "Faster uploads.")
-        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        Port = CType(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
+        Port = FreePort()
         Dim info As New ProcessStartInfo("mono", String.Join(" ", "QsuServer.exe", Port, """" & Folder & """", version, If(down, "down", ""))) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
         Server = Process.Start(info)
@@ -132,6 +129,14 @@ Friend Class StubServer
         Loop
         WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", Port)
     End Sub
+
+    ' A port of this machine that nothing listens on.
+    Public Shared Function FreePort() As Integer
+        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+    End Function
 
     ' Each line the server printed: its start line, then "METHOD URL" for each request.
     Public Function Requests() As List(Of String)

@@ -13,10 +13,7 @@ Public Class JobTests
     End Sub
 
     Private Shared Sub NoServer()
-        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", CType(probe.LocalEndpoint, IPEndPoint).Port)
-        probe.Stop()
+        WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", StubServer.FreePort())
     End Sub
 
     ' The program as the start command runs it, in a process of its own, pointed at the stub.
