@@ -132,7 +132,7 @@ Public Class MainFrm
         Try
             Dim wClient2 As New Net.WebClient
             Dim VersionCheckString As String = wClient2.DownloadString("http://snapupload.example/api.php?action=versioncheck")
-            Dim VersionCheckDouble As Double = CDbl(VersionCheckString)
+            Dim VersionCheckDouble As Double = Double.Parse(VersionCheckString, Globalization.CultureInfo.InvariantCulture)
 
             ' The threshold 2 is shared by all three version checks, so change them together. A
             ' newer version stops the upload before anything is saved.
@@ -212,7 +212,7 @@ Public Class MainFrm
         Try
             Dim wClient As New Net.WebClient
             Dim VersionCheckString As String = wClient.DownloadString("http://snapupload.example/api.php?action=versioncheck")
-            Dim VersionCheckDouble As Double = CDbl(VersionCheckString)
+            Dim VersionCheckDouble As Double = Double.Parse(VersionCheckString, Globalization.CultureInfo.InvariantCulture)
 
             If VersionCheckDouble > 2 Then
                 e.Result = "Update"
@@ -234,7 +234,7 @@ Public Class MainFrm
             Dim wClient As New Net.WebClient
             ' This runs on the UI thread, so the window waits for the server reply.
             Dim VersionCheckString As String = wClient.DownloadString("http://snapupload.example/api.php?action=versioncheck")
-            Dim VersionCheckDouble As Double = CDbl(VersionCheckString)
+            Dim VersionCheckDouble As Double = Double.Parse(VersionCheckString, Globalization.CultureInfo.InvariantCulture)
 
             If VersionCheckDouble > 2 Then
                 UpdateFrm.ShowDialog()

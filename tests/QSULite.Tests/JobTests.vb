@@ -252,6 +252,24 @@ Public Class JobTests
         End Try
     End Sub
 
+    ' A dotted version reads the same under a culture with a decimal comma.
+    <Fact>
+    Public Sub Job8_UpdateCheckReadsTheVersionWhateverTheCulture()
+        Using stub As New StubServer("2.0")
+            Ui.Run(Sub()
+                       Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+                       Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                       Try
+                           Ui.Forms.MainFrm.Show()
+                           Ui.Forms.MainFrm.Button2.PerformClick()
+                       Finally
+                           Threading.Thread.CurrentThread.CurrentCulture = culture
+                       End Try
+                   End Sub)
+            Assert.Equal("QSU is completely up to date!", Ui.Seen.Last())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Job9_UpdateFrmShowsVersionsAndChangelogAndCancelAsks()
         Using stub As New StubServer("2.1")
