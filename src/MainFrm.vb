@@ -120,8 +120,12 @@ Public Class MainFrm
     End Function
 
     Sub PostScreenshot(ByVal Screenshot As Bitmap)
-        ' RunWorkerAsync throws if an upload is still running. UploadingFrm stays open until
-        ' RunWorkerCompleted hides it.
+        ' An upload that is still running keeps this one back, as RunWorkerAsync would throw.
+        ' UploadingFrm stays open until RunWorkerCompleted hides it.
+        If ImageUploader.IsBusy Then
+            QsuIcon.ShowBalloonTip(4000, "Error", "Your screenshot wasn't uploaded because QSU is still uploading the last one!", ToolTipIcon.Error)
+            Exit Sub
+        End If
         UploadingFrm.Show()
         ImageUploader.RunWorkerAsync(Screenshot)
     End Sub

@@ -167,6 +167,21 @@ Public Class JobTests
         End Using
     End Sub
 
+    ' While an upload runs, another is kept back with a balloon and only the first is sent.
+    <Fact>
+    Public Sub Job5_SecondUploadWhileOneRunsIsKeptBack()
+        Using stub As New StubServer()
+            Ui.Run(Sub()
+                       Dim main As MainFrm = Ui.Forms.MainFrm
+                       main.Show()
+                       main.PostScreenshot(New Bitmap(8, 8))
+                       main.PostScreenshot(New Bitmap(8, 8))
+                       Assert.True(Ui.WaitFor(Function() Ui.Forms.UploadedFrm.Visible AndAlso Ui.Seen.Any(Function(text) text.Contains("still uploading"))))
+                   End Sub)
+            Assert.Equal(1, Asked(stub, "upload"))
+        End Using
+    End Sub
+
     ' Version above 2: nothing saved, "out of date" balloon; no link in the answer: "Failed" balloon.
     <Theory>
     <InlineData("2.1", "out of date")>
