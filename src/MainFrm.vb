@@ -150,6 +150,7 @@ Public Class MainFrm
         Dim ScreenshotName As String = GetFreeScreenshotName()
         ' The file is written first because UploadFile sends a file path, not the bitmap.
         ScreenshotBitmap.Save(ScreenshotName, System.Drawing.Imaging.ImageFormat.Png)
+        ScreenshotBitmap.Dispose()
         Try
             'I don't like grabbing information from sites, so I've coded QSU to grab the image! :)
             Dim wc As New Net.WebClient
@@ -187,12 +188,17 @@ Public Class MainFrm
     End Sub
 
     Sub PrintScreenAction()
+        ' KeyStateChecker waits while the dialog is open, so the key starts no capture in it.
+        KeyStateChecker.Stop()
         ' The capture happens before the confirmation dialog opens, so the dialog is not in the
         ' image.
         Dim ScreenshotBitmap As Bitmap = GrabScreenshot()
         If UploadedNotificationFrm.ShowDialog() = Windows.Forms.DialogResult.Yes Then
             PostScreenshot(ScreenshotBitmap)
+        Else
+            ScreenshotBitmap.Dispose()
         End If
+        KeyStateChecker.Start()
     End Sub
 
     Private Sub QsuIcon_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles QsuIcon.MouseDoubleClick

@@ -167,6 +167,23 @@ Public Class JobTests
         End Using
     End Sub
 
+    ' Print pressed while the confirm dialog is open starts no second capture and dialog.
+    <Fact>
+    Public Sub Job5_PrintScreenKeyInTheOpenDialogStartsNoSecondCapture()
+        Using stub As New StubServer()
+            Ui.Run(Sub()
+                       Ui.Answer = Function(text, form)
+                                       Task.Run(Sub() Process.Start("xdotool", "keydown Print sleep 0.7 keyup Print").WaitForExit())
+                                       Task.Delay(1500).ContinueWith(Sub() form.BeginInvoke(Sub() form.DialogResult = DialogResult.No))
+                                       Return DialogResult.None
+                                   End Function
+                       Ui.Forms.MainFrm.Show()
+                       Ui.Forms.MainFrm.Button1.PerformClick()
+                   End Sub)
+            Assert.Equal({"UploadedNotificationFrm"}, Ui.Seen)
+        End Using
+    End Sub
+
     ' While an upload runs, another is kept back with a balloon and only the first is sent.
     <Fact>
     Public Sub Job5_SecondUploadWhileOneRunsIsKeptBack()
