@@ -164,7 +164,7 @@ Public Class MainFrm
 
     Private Sub ImageUploader_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ImageUploader.RunWorkerCompleted
         UploadingFrm.Hide()
-        Dim ServerResponse As String = e.Result
+        Dim ServerResponse As String = If(e.Error Is Nothing, e.Result, e.Error.Message)
         If ServerResponse.Length > "http://".Length AndAlso ServerResponse.Substring(0, "http://".Length) = "http://" Then
             UploadedFrm.TextBox1.Text = e.Result
             UploadedFrm.Show()

@@ -199,6 +199,28 @@ Public Class JobTests
         End Using
     End Sub
 
+    ' A save that fails (the data folder gone) ends in the "Failed" balloon.
+    <Fact>
+    Public Sub Job6_FailedSaveShowsTheFailedBalloon()
+        Dim folder As String = Globals.Dir
+        Using stub As New StubServer()
+            Ui.Run(Sub()
+                       Ui.Answer = Function(text, form) DialogResult.Yes
+                       Dim main As MainFrm = Ui.Forms.MainFrm
+                       main.Show()
+                       Globals.Dir = Path.Combine(stub.Folder, "gone", "qsu_lite")
+                       Try
+                           main.Button1.PerformClick()
+                           Assert.True(Ui.WaitFor(Function() Ui.Seen.Any(Function(text) text.Contains("Failed to upload your screenshot"))))
+                       Finally
+                           Globals.Dir = folder
+                       End Try
+                   End Sub)
+            Assert.Equal("UploadedNotificationFrm", Ui.Seen.First())
+            Assert.Equal(0, Asked(stub, "upload"))
+        End Using
+    End Sub
+
     ' Version above 2: nothing saved, "out of date" balloon; no link in the answer: "Failed" balloon.
     <Theory>
     <InlineData("2.1", "out of date")>
