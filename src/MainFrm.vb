@@ -74,9 +74,9 @@ Public Class MainFrm
     End Function
 
     Private Sub MainFrm_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' A close only really closes after an Exit item has set ClosingApp. Otherwise the close is
-        ' cancelled and the app stays in the tray.
-        If ClosingApp = False Then
+        ' A close only really closes after an Exit item has set ClosingApp, or when Windows shuts
+        ' down or logs off. Otherwise the close is cancelled and the app stays in the tray.
+        If ClosingApp = False AndAlso e.CloseReason <> CloseReason.WindowsShutDown Then
             Me.Hide()
             QsuIcon.ShowBalloonTip(3000, "Running...", "QSU will continue to run in the background.", ToolTipIcon.Info)
             e.Cancel = True
