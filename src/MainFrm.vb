@@ -32,7 +32,7 @@ Public Class MainFrm
         End If
 
         'Ensure directory exists!
-        If FileIO.FileSystem.DirectoryExists(Dir) = False Then
+        If FileIO.FileSystem.DirectoryExists(Dir + "\images") = False Then
             FileIO.FileSystem.CreateDirectory(Dir)
             FileIO.FileSystem.CreateDirectory(Dir + "\images")
         End If

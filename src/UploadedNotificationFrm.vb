@@ -8,9 +8,9 @@ Public Class UploadedNotificationFrm
         ' This will position the form in the lower right corner
         'of the working area of your screen.
 
-        Dim x As Integer = My.Computer.Screen.WorkingArea.Width - Me.Size.Width
-        ' With a 1920x1040 working area and a 419x135 form, the location is (1501, 905).
-        Dim y As Integer = My.Computer.Screen.WorkingArea.Height - Me.Size.Height
+        Dim x As Integer = My.Computer.Screen.WorkingArea.Right - Me.Size.Width
+        ' With a 1920x1040 working area at the origin and a 419x135 form, the location is (1501, 905).
+        Dim y As Integer = My.Computer.Screen.WorkingArea.Bottom - Me.Size.Height
         Me.Location = New Point(x, y)
     End Sub
 
