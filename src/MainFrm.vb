@@ -37,8 +37,8 @@ Public Class MainFrm
             FileIO.FileSystem.CreateDirectory(Dir + "\images")
         End If
 
-        ' Assigning 2.0 to a String gives "2", so ".0" is appended and the title shows "(v2.0)".
-        Dim BuiltVersion As String = 2.0
+        ' Assigning ProgramVersion to a String gives "2", so ".0" is appended and the title shows "(v2.0)".
+        Dim BuiltVersion As String = ProgramVersion
         If BuiltVersion.Contains(".") = False Then BuiltVersion = BuiltVersion + ".0"
         Text = Text + " (v" + BuiltVersion + ")"
         InOperationCheck()
@@ -138,9 +138,8 @@ Public Class MainFrm
             Dim VersionCheckString As String = wClient2.DownloadString("http://snapupload.example/api.php?action=versioncheck")
             Dim VersionCheckDouble As Double = Double.Parse(VersionCheckString, Globalization.CultureInfo.InvariantCulture)
 
-            ' The threshold 2 is shared by all three version checks, so change them together. A
-            ' newer version stops the upload before anything is saved.
-            If VersionCheckDouble > 2 Then e.Result = "out_of_date" : Exit Sub
+            ' A newer version stops the upload before anything is saved.
+            If VersionCheckDouble > ProgramVersion Then e.Result = "out_of_date" : Exit Sub
         Catch ex As Exception
             ' This message is overwritten by the upload result below, so a failed version check
             ' does not block the upload.
@@ -224,7 +223,7 @@ Public Class MainFrm
             Dim VersionCheckString As String = wClient.DownloadString("http://snapupload.example/api.php?action=versioncheck")
             Dim VersionCheckDouble As Double = Double.Parse(VersionCheckString, Globalization.CultureInfo.InvariantCulture)
 
-            If VersionCheckDouble > 2 Then
+            If VersionCheckDouble > ProgramVersion Then
                 e.Result = "Update"
             Else
                 e.Result = "No"
@@ -246,7 +245,7 @@ Public Class MainFrm
             Dim VersionCheckString As String = wClient.DownloadString("http://snapupload.example/api.php?action=versioncheck")
             Dim VersionCheckDouble As Double = Double.Parse(VersionCheckString, Globalization.CultureInfo.InvariantCulture)
 
-            If VersionCheckDouble > 2 Then
+            If VersionCheckDouble > ProgramVersion Then
                 UpdateFrm.ShowDialog()
             Else
                 MsgBox("QSU is completely up to date!", MsgBoxStyle.Information)

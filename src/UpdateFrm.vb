@@ -9,7 +9,7 @@ Public Class UpdateFrm
     End Sub
 
     Public Sub LoadUpdateData()
-        YourVersionLabel.Text = (2.0).ToString
+        YourVersionLabel.Text = ProgramVersion.ToString
         If Not YourVersionLabel.Text.Contains(".") Then
             YourVersionLabel.Text = YourVersionLabel.Text & ".0"
         End If
