@@ -4,11 +4,10 @@ Imports System.Runtime.InteropServices
 Public Class MainFrm
     Public Declare Function GetAsyncKeyState Lib "user32" (ByVal vKey As Integer) As Short
 
-    Public Function GetKeyState(ByVal key1 As Integer) As Boolean
-        Dim returnedState As Short = GetAsyncKeyState(key1)
+    Public Function GetKeyState(ByVal vKey As Integer) As Boolean
         ' GetAsyncKeyState is nonzero if the key is down or was pressed since the last call, so
         ' either case counts as pressed.
-        If returnedState = 0 Then
+        If GetAsyncKeyState(vKey) = 0 Then
             Return False
         Else
             Return True
@@ -92,11 +91,8 @@ Public Class MainFrm
     End Sub
 
     Function GrabScreenshot() As Bitmap
-        Dim ScreenWidth, ScreenHeight As Integer
         Me.Opacity = 0
 
-        ScreenWidth = My.Computer.Screen.Bounds.Width
-        ScreenHeight = My.Computer.Screen.Bounds.Height
         Dim bmpScreen As New Bitmap(Screen.PrimaryScreen.Bounds.Width, _
                                     Screen.PrimaryScreen.Bounds.Height)
         Dim g As Graphics = Graphics.FromImage(bmpScreen)
@@ -153,9 +149,7 @@ Public Class MainFrm
         Try
             'I don't like grabbing information from sites, so I've coded QSU to grab the image! :)
             Dim wc As New Net.WebClient
-            Dim address As String = "http://snapupload.example/api.php?action=upload"
-            Dim resp As String = System.Text.Encoding.ASCII.GetString(wc.UploadFile(address, ScreenshotName))
-            e.Result = resp
+            e.Result = System.Text.Encoding.ASCII.GetString(wc.UploadFile("http://snapupload.example/api.php?action=upload", ScreenshotName))
         Catch ex As Exception
             e.Result = ex.Message
         End Try
