@@ -54,11 +54,11 @@ Public Class MainFrm
 
     Function InOperationCheck(Optional Silent As Boolean = False)
         Try
-            Dim wClient2 As New Net.WebClient
-            Dim wBackS As String = wClient2.DownloadString("http://snapupload.example/api.php?action=inOperation")
+            Dim wClient As New Net.WebClient
+            Dim Reply As String = wClient.DownloadString("http://snapupload.example/api.php?action=inOperation")
             ' Only the exact reply "yes" counts as running. Silent suppresses only the connection
             ' message, never OutOfOrderFrm.
-            If wBackS = "yes" Then
+            If Reply = "yes" Then
                 Return True
             Else
                 OutOfOrderFrm.ShowDialog()
@@ -130,8 +130,8 @@ Public Class MainFrm
         ' The check opens its dialogs on the UI thread, where MainFrm and its forms live.
         Invoke(Sub() InOperationCheck())
         Try
-            Dim wClient2 As New Net.WebClient
-            Dim VersionCheckString As String = wClient2.DownloadString("http://snapupload.example/api.php?action=versioncheck")
+            Dim wClient As New Net.WebClient
+            Dim VersionCheckString As String = wClient.DownloadString("http://snapupload.example/api.php?action=versioncheck")
             Dim VersionCheckDouble As Double = Double.Parse(VersionCheckString, Globalization.CultureInfo.InvariantCulture)
 
             ' A newer version stops the upload before anything is saved.
@@ -231,7 +231,7 @@ Public Class MainFrm
         If e.Result = "Update" Then UpdateNotificationFrm.Show()
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As System.EventArgs) Handles Button2.Click
         'I know this isn't too great, but I don't want to bother the user everytime they start the app with a notification!
         Try
             Dim wClient As New Net.WebClient

@@ -1,6 +1,6 @@
 Public Class UploadedNotificationFrm
 
-    Private Sub TrayNotificationFrm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub UploadedNotificationFrm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         PositionNotification()
     End Sub
 
