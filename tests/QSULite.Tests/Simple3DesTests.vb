@@ -1,9 +1,9 @@
 Imports QSU_Lite
 
-' Job 12: Simple3Des(key).EncryptData / DecryptData.
+' Simple3Des(key).EncryptData / DecryptData.
 Public Class Simple3DesTests
     <Fact>
-    Public Sub Job12_RoundTripGivesTheTextBack()
+    Public Sub RoundTripGivesTheTextBack()
         Dim encrypted As String = New Simple3Des("secret").EncryptData("QSU Lite")
         Assert.NotEqual("QSU Lite", encrypted)
         Assert.Equal("QSU Lite", New Simple3Des("secret").DecryptData(encrypted))

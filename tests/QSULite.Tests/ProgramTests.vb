@@ -3,9 +3,9 @@ Imports System.Net
 Imports System.Threading.Tasks
 Imports QSU_Lite
 
-' One test a job of shared/JOBS.md, through the program's own forms as it joins them, then the
-' branches those jobs rest on.
-Public Class JobTests
+' Each thing the program does, through its own forms as it joins them, then the branches those
+' rest on.
+Public Class ProgramTests
     Shared Sub New()
         Dim appData As String = Path.Combine(Path.GetTempPath(), "qsu-tests-" & Process.GetCurrentProcess().Id)
         Directory.CreateDirectory(appData)
@@ -39,7 +39,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub Job1_StartOpensTheMainWindowAndAsksTheServer()
+    Public Sub StartOpensTheMainWindowAndAsksTheServer()
         Using stub As New StubServer()
             Globals.HasAppInit = False
             Dim title As String = Nothing, shown As Boolean, logo As Image = Nothing
@@ -61,7 +61,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job2_HideArgumentHidesTheWindowAndKeepsRunning()
+    Public Sub HideArgumentHidesTheWindowAndKeepsRunning()
         Using stub As New StubServer()
             Dim hidden As Boolean
             Ui.RunProgram({"-hide"}, Sub()
@@ -74,7 +74,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job3_CloseGoesToTheTrayAndOpenShowsTheWindowAgain()
+    Public Sub CloseGoesToTheTrayAndOpenShowsTheWindowAgain()
         Using stub As New StubServer()
             Dim hidden, balloon, reopened As Boolean
             Ui.Run(Sub()
@@ -93,7 +93,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job4_ExitFromTheTrayMenuEndsTheProgram()
+    Public Sub ExitFromTheTrayMenuEndsTheProgram()
         Using stub As New StubServer()
             Dim main As MainFrm = Nothing
             Dim icon As NotifyIcon = Nothing
@@ -108,7 +108,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job5_ScreenshotIsSavedUploadedAndItsLinkShown()
+    Public Sub ScreenshotIsSavedUploadedAndItsLinkShown()
         Using stub As New StubServer()
             Dim saved As String = Nothing, link As String = Nothing
             Ui.Run(Sub()
@@ -129,7 +129,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job5_NoSavesAndSendsNothing()
+    Public Sub AnsweringNoSavesAndSendsNothing()
         Using stub As New StubServer()
             Ui.Run(Sub()
                        Ui.Answer = Function(text, form) DialogResult.No
@@ -147,7 +147,7 @@ Public Class JobTests
 
     ' Short presses, as a user's, each seen by one KeyStateChecker tick at most.
     <Fact>
-    Public Sub Job5_PrintScreenKeyTakesAScreenshot()
+    Public Sub PrintScreenKeyTakesAScreenshot()
         Using stub As New StubServer()
             Ui.Run(Sub()
                        Ui.Answer = Function(text, form) DialogResult.No
@@ -169,7 +169,7 @@ Public Class JobTests
 
     ' Print pressed while the confirm dialog is open starts no second capture and dialog.
     <Fact>
-    Public Sub Job5_PrintScreenKeyInTheOpenDialogStartsNoSecondCapture()
+    Public Sub PrintScreenKeyInTheOpenDialogStartsNoSecondCapture()
         Using stub As New StubServer()
             Ui.Run(Sub()
                        Ui.Answer = Function(text, form)
@@ -186,7 +186,7 @@ Public Class JobTests
 
     ' While an upload runs, another is kept back with a balloon and only the first is sent.
     <Fact>
-    Public Sub Job5_SecondUploadWhileOneRunsIsKeptBack()
+    Public Sub SecondUploadWhileOneRunsIsKeptBack()
         Using stub As New StubServer()
             Ui.Run(Sub()
                        Dim main As MainFrm = Ui.Forms.MainFrm
@@ -201,7 +201,7 @@ Public Class JobTests
 
     ' A save that fails (the data folder gone) ends in the "Failed" balloon.
     <Fact>
-    Public Sub Job6_FailedSaveShowsTheFailedBalloon()
+    Public Sub FailedSaveShowsTheFailedBalloon()
         Dim folder As String = Globals.Dir
         Using stub As New StubServer()
             Ui.Run(Sub()
@@ -225,7 +225,7 @@ Public Class JobTests
     <Theory>
     <InlineData("2.1", "out of date")>
     <InlineData("2.0", "Failed to upload your screenshot")>
-    Public Sub Job6_RefusedOrFailedUploadShowsAnErrorBalloon(version As String, balloon As String)
+    Public Sub RefusedOrFailedUploadShowsAnErrorBalloon(version As String, balloon As String)
         Using stub As New StubServer(version)
             Ui.Run(Sub()
                        Ui.Answer = Function(text, form) DialogResult.Yes
@@ -242,7 +242,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job7_OutOfOrderServerOpensOutOfOrderFrmWhoseCloseEndsTheProgram()
+    Public Sub OutOfOrderServerOpensOutOfOrderFrmWhoseCloseEndsTheProgram()
         Using stub As New StubServer(down:=True), program As Process = StartProgram(stub)
             Try
                 OnWindow(program, "--name ""^Close QSU$"" mousemove --window %1 5 5 click 1")
@@ -256,7 +256,7 @@ Public Class JobTests
     ' Answered with Cancel, OutOfOrderFrm lets the start and the upload go on. Each shows on the
     ' windows' thread, where its Close QSU reaches MainFrm.
     <Fact>
-    Public Sub Job7_EachUploadRunsTheCheckOnTheWindowsThread()
+    Public Sub EachUploadRunsTheInOperationCheckOnTheWindowsThread()
         Using stub As New StubServer(down:=True)
             Dim elsewhere As Boolean
             Ui.Run(Sub()
@@ -275,7 +275,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job7_InOperationCheckAnswers()
+    Public Sub InOperationCheckAnswers()
         Using stub As New StubServer()
             Ui.Run(Sub() Assert.True(Ui.Forms.MainFrm.InOperationCheck()))
             Assert.Empty(Ui.Seen)
@@ -292,7 +292,7 @@ Public Class JobTests
     <InlineData("2.1", "UpdateFrm")>
     <InlineData("2", "QSU is completely up to date!")>
     <InlineData(Nothing, "QSU failed to check for an update!")>
-    Public Sub Job8_UpdateCheckButton(version As String, dialog As String)
+    Public Sub UpdateCheckButton(version As String, dialog As String)
         Dim stub As StubServer = If(version Is Nothing, Nothing, New StubServer(version))
         If stub Is Nothing Then NoServer()
         Try
@@ -308,7 +308,7 @@ Public Class JobTests
 
     ' A dotted version reads the same under a culture with a decimal comma.
     <Fact>
-    Public Sub Job8_UpdateCheckReadsTheVersionWhateverTheCulture()
+    Public Sub UpdateCheckReadsTheVersionWhateverTheCulture()
         Using stub As New StubServer("2.0")
             Ui.Run(Sub()
                        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
@@ -325,7 +325,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job9_UpdateFrmShowsVersionsAndChangelogAndCancelAsks()
+    Public Sub UpdateFrmShowsVersionsAndChangelogAndCancelAsks()
         Using stub As New StubServer("2.1")
             Ui.Run(Sub()
                        Dim update As UpdateFrm = Ui.Forms.UpdateFrm
@@ -345,7 +345,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job9_ChangelogOrMetaFailure()
+    Public Sub UpdateFrmChangelogOrMetaFailure()
         Using stub As New StubServer("2.1")
             File.Delete(Path.Combine(stub.Folder, "changelog.txt"))
             Ui.Run(Sub()
@@ -364,10 +364,10 @@ Public Class JobTests
         Assert.StartsWith("Failed to load update data!", Ui.Seen.Single())
     End Sub
 
-    ' Jobs 10 and 9 as a user runs them: the program started, its notification's Update, then
+    ' The update as a user runs it: the program started, its notification's Update, then
     ' UpdateFrm's Update, each taken with the Return key.
     <Fact>
-    Public Sub Job10_UpdateNotificationLeadsToTheDownloadedUpdateAndTheProgramEnds()
+    Public Sub UpdateNotificationLeadsToTheDownloadedUpdateAndTheProgramEnds()
         Dim download As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "QsuLite_update.tmp")
         File.Delete(download)
         Using stub As New StubServer("2.1")
@@ -387,7 +387,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job10_UpdateNotificationShowsOnlyAboveVersion2()
+    Public Sub UpdateNotificationShowsOnlyAboveVersion2()
         For Each version As String In {"2.1", "2.0"}
             Using stub As New StubServer(version)
                 Ui.Run(Sub()
@@ -402,7 +402,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job10_UpdateNotificationButtons()
+    Public Sub UpdateNotificationButtons()
         Using stub As New StubServer("2.1")
             Ui.Run(Sub()
                        Dim notification As UpdateNotificationFrm = Ui.Forms.UpdateNotificationFrm
@@ -422,7 +422,7 @@ Public Class JobTests
     ' The host's browser is not rebuilt: a stand-in on PATH, which Mono finds under the URL's
     ' own path, notes that it was asked.
     <Fact>
-    Public Sub Job11_WebsiteButtonAsksTheBrowserToOpenTheSite()
+    Public Sub WebsiteButtonAsksTheBrowserToOpenTheSite()
         Dim bin As String = Path.Combine(Path.GetTempPath(), "qsu-browser-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(bin, "http:"))
         Dim browser As String = Path.Combine(bin, "http:", "snapupload.example")
