@@ -448,17 +448,17 @@ Public Class ProgramTests
     <Fact>
     Public Sub FreeScreenshotNameIsTheLowestUnused()
         Using main As New MainFrm()
-        Dim first As String = main.GetFreeScreenshotName()
-        Dim number As Integer = CInt(first.Substring(first.LastIndexOf("screenshot") + 10).Replace(".png", ""))
-        Dim name As Func(Of Integer, String) = Function(n) Globals.Dir & "\images\screenshot" & n & ".png"
-        File.WriteAllText(name(number), "")
-        File.WriteAllText(name(number + 2), "")
-        Try
-            Assert.Equal(name(number + 1), main.GetFreeScreenshotName())
-        Finally
-            File.Delete(name(number))
-            File.Delete(name(number + 2))
-        End Try
+            Dim first As String = main.GetFreeScreenshotName()
+            Dim number As Integer = CInt(first.Substring(first.LastIndexOf("screenshot") + "screenshot".Length).Replace(".png", ""))
+            Dim name As Func(Of Integer, String) = Function(n) Globals.Dir & "\images\screenshot" & n & ".png"
+            File.WriteAllText(name(number), "")
+            File.WriteAllText(name(number + 2), "")
+            Try
+                Assert.Equal(name(number + 1), main.GetFreeScreenshotName())
+            Finally
+                File.Delete(name(number))
+                File.Delete(name(number + 2))
+            End Try
         End Using
     End Sub
 End Class
